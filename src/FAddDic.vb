@@ -1,0 +1,165 @@
+Imports System.Data.SqlServerCe
+Imports System.IO
+Imports System.Text
+
+Public Class FAddDic
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub FAddDic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Gvars.fromAddDic = True
+        InputPanel1.Enabled = True
+        insWord.Focus()
+
+    End Sub
+
+    Private Sub ButCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButCancel.Click
+        If Gvars.Beep Then Gvars.MessageBeep(&H1)
+
+        ' Disables the input panel before closing so the soft keyboard does not stay up.
+        InputPanel1.Enabled = False
+        Me.Close()
+    End Sub
+
+    Private Sub ButAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButAdd.Click
+        If Gvars.Beep Then Gvars.MessageBeep(&H1)
+        ' Empty input is ignored and the dialog stays open.
+        If insWord.Text.Length = 0 Then Exit Sub
+
+        Dim dmyI, selS As Integer
+        Dim outCom As String
+        Dim dmyB As Boolean
+        Dim newWord As String
+
+        dmyI = 0
+        newWord = ""
+        ' The caret position is kept so a rejected word can be edited where the user left off.
+        selS = insWord.SelectionStart
+        dmyB = False
+
+        'check entries
+        newWord = insWord.Text
+        ' Any character outside a-z after lowercasing marks the word invalid, so upper case is
+        ' accepted but digits, spaces and accented letters are rejected.
+        For dmyI = 0 To newWord.Length - 1
+            If Not newWord.ToLower.Chars(dmyI) = "a" And Not newWord.ToLower.Chars(dmyI) = "b" And Not newWord.ToLower.Chars(dmyI) = "c" And _
+               Not newWord.ToLower.Chars(dmyI) = "d" And Not newWord.ToLower.Chars(dmyI) = "e" And Not newWord.ToLower.Chars(dmyI) = "f" And _
+               Not newWord.ToLower.Chars(dmyI) = "g" And Not newWord.ToLower.Chars(dmyI) = "h" And Not newWord.ToLower.Chars(dmyI) = "i" And _
+               Not newWord.ToLower.Chars(dmyI) = "j" And Not newWord.ToLower.Chars(dmyI) = "k" And Not newWord.ToLower.Chars(dmyI) = "l" And _
+               Not newWord.ToLower.Chars(dmyI) = "m" And Not newWord.ToLower.Chars(dmyI) = "n" And Not newWord.ToLower.Chars(dmyI) = "o" And _
+               Not newWord.ToLower.Chars(dmyI) = "p" And Not newWord.ToLower.Chars(dmyI) = "q" And Not newWord.ToLower.Chars(dmyI) = "r" And _
+               Not newWord.ToLower.Chars(dmyI) = "s" And Not newWord.ToLower.Chars(dmyI) = "t" And Not newWord.ToLower.Chars(dmyI) = "u" And _
+               Not newWord.ToLower.Chars(dmyI) = "v" And Not newWord.ToLower.Chars(dmyI) = "w" And Not newWord.ToLower.Chars(dmyI) = "x" And _
+               Not newWord.ToLower.Chars(dmyI) = "y" And Not newWord.ToLower.Chars(dmyI) = "z" Then
+
+                dmyB = True
+            End If
+
+        Next
+
+        If dmyB Then
+            MsgBox("Accepted characters are A-Z")
+            insWord.Focus()
+            insWord.SelectionStart = selS
+
+            Exit Sub
+        End If
+
+        outCom = ""
+        ' Maps each letter to its phone keypad digit, with 7 and 9 taking four letters each. The
+        ' check above guarantees one digit per letter, so "Hello" gives "43556".
+        For dmyI = 0 To insWord.Text.Length - 1
+            If insWord.Text.ToLower.Chars(dmyI) = "a" Or insWord.Text.ToLower.Chars(dmyI) = "b" Or insWord.Text.ToLower.Chars(dmyI) = "c" Then outCom &= "2".ToString
+            If insWord.Text.ToLower.Chars(dmyI) = "d" Or insWord.Text.ToLower.Chars(dmyI) = "e" Or insWord.Text.ToLower.Chars(dmyI) = "f" Then outCom &= "3".ToString
+            If insWord.Text.ToLower.Chars(dmyI) = "g" Or insWord.Text.ToLower.Chars(dmyI) = "h" Or insWord.Text.ToLower.Chars(dmyI) = "i" Then outCom &= "4".ToString
+            If insWord.Text.ToLower.Chars(dmyI) = "j" Or insWord.Text.ToLower.Chars(dmyI) = "k" Or insWord.Text.ToLower.Chars(dmyI) = "l" Then outCom &= "5".ToString
+            If insWord.Text.ToLower.Chars(dmyI) = "m" Or insWord.Text.ToLower.Chars(dmyI) = "n" Or insWord.Text.ToLower.Chars(dmyI) = "o" Then outCom &= "6".ToString
+            If insWord.Text.ToLower.Chars(dmyI) = "p" Or insWord.Text.ToLower.Chars(dmyI) = "q" Or insWord.Text.ToLower.Chars(dmyI) = "r" Or insWord.Text.ToLower.Chars(dmyI) = "s" Then outCom &= "7".ToString
+            If insWord.Text.ToLower.Chars(dmyI) = "t" Or insWord.Text.ToLower.Chars(dmyI) = "u" Or insWord.Text.ToLower.Chars(dmyI) = "v" Then outCom &= "8".ToString
+            If insWord.Text.ToLower.Chars(dmyI) = "w" Or insWord.Text.ToLower.Chars(dmyI) = "x" Or insWord.Text.ToLower.Chars(dmyI) = "y" Or insWord.Text.ToLower.Chars(dmyI) = "z" Then outCom &= "9".ToString
+        Next
+        'create db connection
+        Dim sqlDic As New SqlCeConnection()
+        ' The database file is expected in the folder of the executing assembly.
+        Dim assPath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        sqlDic = New SqlCeConnection("Data Source=" + assPath + "\WordList.dat; password = YOUR_DB_PASSWORD")
+
+        ' Open sits outside the Try, so an open failure goes to the caller instead of ShowErrors.
+        sqlDic.Open()
+
+        Try
+
+            Dim sqlCmdt As SqlCeCommand = sqlDic.CreateCommand()
+            sqlCmdt.CommandText = "Insert into wrds(Words, ID) " & _
+                                    "Values (@word, @id)"
+            ' The word is stored as typed, but its code comes from the lowercased text, so "Hello"
+            ' and "hello" get the same ID.
+            sqlCmdt.Parameters.Add(New SqlCeParameter("@word", insWord.Text))
+            sqlCmdt.Parameters.Add(New SqlCeParameter("@id", outCom))
+
+            sqlCmdt.ExecuteNonQuery()
+            InputPanel1.Enabled = False
+
+            Me.Close()
+
+        Catch exp As SqlCeException
+            ' On failure the dialog stays open with the caret at the end of the text, so the user
+            ' can edit and retry.
+            ShowErrors(exp)
+            insWord.Focus()
+            insWord.SelectionStart = insWord.Text.Length
+        End Try
+
+        sqlDic.Close()
+        sqlDic.Dispose()
+
+    End Sub
+
+    ''' <summary>
+    ''' Shows the inner exception first, then one message per SqlCeError. Zero numeric parameters
+    ''' and empty string parameters are left out.
+    ''' </summary>
+    Public Shared Sub ShowErrors(ByVal e As SqlCeException)
+        Dim errorCollection As SqlCeErrorCollection = e.Errors
+        Dim bld As New StringBuilder
+        Dim err As SqlCeError
+
+
+        Dim inner As Exception = e.InnerException
+        If Not (inner Is Nothing) Then
+            System.Windows.Forms.MessageBox.Show("Inner Exception: " + inner.ToString())
+        End If
+
+        Dim numPar As Integer
+        Dim errPar As String
+        For Each err In errorCollection
+            bld.Append(ControlChars.Cr + " Error Code: " + err.HResult.ToString("X"))
+            bld.Append(ControlChars.Cr + " Message   : " + err.Message)
+            bld.Append(ControlChars.Cr + " Minor Err.: " + err.NativeError.ToString())
+            bld.Append(ControlChars.Cr + " Source    : " + err.Source)
+
+            For Each numPar In err.NumericErrorParameters
+                If 0 <> numPar Then bld.Append(ControlChars.Cr + " Num. Par. : " + numPar.ToString())
+            Next
+
+            For Each errPar In err.ErrorParameters
+                If String.Empty <> errPar Then bld.Append(ControlChars.Cr + " Err. Par. : " + errPar)
+            Next
+
+            ' Native error 25016 is reported as a duplicate entry. Every other error shows the
+            ' full detail text.
+            If err.NativeError.ToString = "25016" Then
+                MsgBox("Entry already exists.")
+            Else
+                System.Windows.Forms.MessageBox.Show(bld.ToString())
+            End If
+
+            ' Empties the buffer so each message box holds only the current error.
+            bld.Remove(0, bld.Length)
+        Next
+    End Sub
+
+End Class
