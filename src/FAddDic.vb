@@ -84,7 +84,7 @@ Public Class FAddDic
         'create db connection
         Dim sqlDic As New SqlCeConnection()
         ' The database file is expected in the folder of the executing assembly.
-        Dim assPath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        Dim assPath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
         sqlDic = New SqlCeConnection("Data Source=" + assPath + "\WordList.dat; password = YOUR_DB_PASSWORD")
 
         ' Open sits outside the Try, so an open failure goes to the caller instead of ShowErrors.

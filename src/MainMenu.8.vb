@@ -91,7 +91,7 @@ Partial Public Class MainMenu
                     invButLeft.Image.Dispose()
                     invButRight.Image.Dispose()
                     invButCaps.Image.Dispose()
-                End If : Dim FileVar = Path + "\Skins\Round\"
+                End If : Dim FileVar = Path + "/Skins/Round/"
                 ' Progress rises by 2 for each image. The 22 normal images take it from 2 to 44,
                 ' the 20 inverts from 46 to 84, and layout and stacking fill 86 to 100. The bar
                 ' keeps its default 0 to 100 range, so more images need smaller steps. A value
@@ -121,7 +121,7 @@ Partial Public Class MainMenu
                 progSplash.Value = 42 : ButCaps.Image = New Bitmap(FileVar.ToString & "ButCaps" & ".gif")
                 progSplash.Value = 44 : ButSend.Image = New Bitmap(FileVar.ToString & "ButSend" & ".gif")
                 '-- Load the inverts
-                FileVar = Path + "\Skins\Round\Inverts\"
+                FileVar = Path + "/Skins/Round/Inverts/"
                 ' Inverts are read from the Inverts subfolder with an inv prefix, for example
                 ' Round\Inverts\invButOne.gif.
                 progSplash.Value = 46 : invButOne.Image = New Bitmap(FileVar.ToString & "invButOne" & ".gif")
@@ -278,7 +278,7 @@ Partial Public Class MainMenu
                     invButLeft.Image.Dispose()
                     invButRight.Image.Dispose()
                     invButCaps.Image.Dispose()
-                End If : Dim FileVar = Path + "\Skins\Square\"
+                End If : Dim FileVar = Path + "/Skins/Square/"
                 progSplash.Value = 2 : BackGround.Image = New Bitmap(FileVar.ToString & "Background" & ".gif")
                 ' Images load in the same order and with the same file names as the round set, so
                 ' both skin folders need identical file lists.
@@ -304,7 +304,7 @@ Partial Public Class MainMenu
                 progSplash.Value = 42 : ButCaps.Image = New Bitmap(FileVar.ToString & "ButCaps" & ".gif")
                 progSplash.Value = 44 : ButSend.Image = New Bitmap(FileVar.ToString & "ButSend" & ".gif")
                 '-- Load the inverts
-                FileVar = Path + "\Skins\Square\Inverts\"
+                FileVar = Path + "/Skins/Square/Inverts/"
                 progSplash.Value = 46 : invButOne.Image = New Bitmap(FileVar.ToString & "invButOne" & ".gif")
                 progSplash.Value = 48 : invButTwo.Image = New Bitmap(FileVar.ToString & "invButTwo" & ".gif")
                 progSplash.Value = 50 : invButThree.Image = New Bitmap(FileVar.ToString & "invButThree" & ".gif")

@@ -356,6 +356,7 @@ Partial Class MainMenu
         Me.ToolBar1.Buttons.Add(Me.MenuExit)
         Me.ToolBar1.Buttons.Add(Me.MenuRegister)
         Me.ToolBar1.ImageList = Me.ImageList1
+        Me.ToolBar1.Dock = System.Windows.Forms.DockStyle.Bottom
         '
         'MenuSkin
         '
@@ -583,6 +584,7 @@ Partial Class MainMenu
         'MainMenu
         '
         Me.BackColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.ClientSize = New System.Drawing.Size(240, 298)
         Me.Controls.Add(Me.SmileyCntx)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Message)

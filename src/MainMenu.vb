@@ -158,9 +158,9 @@ Partial Public Class MainMenu
 
     ''' <summary>
     ''' Shared, so it is worked out once for the class. Windows CE has no current directory, so
-    ''' files next to the program have to be found from the assembly's own CodeBase folder.
+    ''' files next to the program have to be found from the assembly's own folder.
     ''' </summary>
-    Public Shared Path As Object = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName.CodeBase)
+    Public Shared Path As Object = IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
 
     Public Shared Sub Main()
         ' Blocks until this form closes, and the process exits when it returns.

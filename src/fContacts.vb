@@ -17,7 +17,7 @@ Public Class fContacts
     ''' This is the folder of the running assembly, and skin files are read from below it. Because
     ''' this field is named Path, System.IO.Path must be written in full inside this class.
     ''' </summary>
-    Dim Path = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+    Dim Path = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
 
     Sub New()
         ' This call is required by the Windows Form Designer.
@@ -74,7 +74,7 @@ Public Class fContacts
         ' differ only in that folder name, so keep them in step.
         If Skin = False Then
             Try
-                Dim ConPath = Path + "\Skins\Round\" + "ContactTab\"
+                Dim ConPath = Path + "/Skins/Round/" + "ContactTab/"
                 ' If any bitmap is missing or unreadable, the rest of this block is skipped.
                 ' Images loaded before the failure stay, but the layout and draw order below are
                 ' not applied.
@@ -85,7 +85,7 @@ Public Class fContacts
                 butDn.Image = New Bitmap(ConPath.ToString + "downArr.gif")
                 ' The Inverts folder holds the pressed-state images shown over a button while it
                 ' is held down.
-                ConPath = Path + "\Skins\Round\" + "ContactTab\Inverts\"
+                ConPath = Path + "/Skins/Round/" + "ContactTab/Inverts/"
                 invAddCnt.Image = New Bitmap(ConPath.ToString + "invAdd.gif")
                 invRmvCnt.Image = New Bitmap(ConPath.ToString + "invMinus.gif")
                 invUp.Image = New Bitmap(ConPath.ToString + "invUpArr.gif")
@@ -135,13 +135,13 @@ Public Class fContacts
             End Try
         Else
             Try
-                Dim ConPath = Path + "\Skins\Square\" + "ContactTab\"
+                Dim ConPath = Path + "/Skins/Square/" + "ContactTab/"
                 Background.Image = New Bitmap(ConPath.ToString + "Background.gif")
                 butAddCnt.Image = New Bitmap(ConPath.ToString + "Add.gif")
                 butRmvCnt.Image = New Bitmap(ConPath.ToString + "Minus.gif")
                 butUp.Image = New Bitmap(ConPath.ToString + "upArr.gif")
                 butDn.Image = New Bitmap(ConPath.ToString + "downArr.gif")
-                ConPath = Path + "\Skins\Square\" + "ContactTab\Inverts\"
+                ConPath = Path + "/Skins/Square/" + "ContactTab/Inverts/"
                 invAddCnt.Image = New Bitmap(ConPath.ToString + "invAdd.gif")
                 invRmvCnt.Image = New Bitmap(ConPath.ToString + "invMinus.gif")
                 invUp.Image = New Bitmap(ConPath.ToString + "invUpArr.gif")

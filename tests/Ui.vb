@@ -1,0 +1,86 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the program's forms as a user does: presses keys through their mouse and click events,
+''' lets the timers tick through the message loop, and answers the modal boxes that appear.
+''' </summary>
+Public Module Ui
+    Private Const Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    ''' <summary>The folder of the program, where it reads its settings, skins and word list.</summary>
+    Public ReadOnly Property ProgramFolder() As String
+        Get
+            Return IO.Path.GetDirectoryName(GetType(MainMenu).Assembly.Location)
+        End Get
+    End Property
+
+    ''' <summary>Runs the message loop for the given time.</summary>
+    Public Sub Pump(ByVal milliseconds As Integer)
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop While DateTime.Now < until
+    End Sub
+
+    Private Sub Raise(ByVal control As Control, ByVal name As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(name, Hidden).Invoke(control, New Object() {e})
+    End Sub
+
+    ''' <summary>Presses and releases a control, holding it for the given time; Windows Forms raises Click before MouseUp.</summary>
+    Public Sub Press(ByVal control As Control, Optional ByVal holdMilliseconds As Integer = 0)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)
+        Raise(control, "OnMouseDown", e)
+        If holdMilliseconds > 0 Then Pump(holdMilliseconds)
+        Raise(control, "OnClick", e)
+        Raise(control, "OnMouseUp", e)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Reads a field of the form that the program keeps to itself.</summary>
+    Public Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, Hidden).GetValue(target)
+    End Function
+
+    ''' <summary>Calls a method of the form that the program keeps to itself.</summary>
+    Public Function Run(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, Hidden).Invoke(target, args)
+    End Function
+End Module
+
+''' <summary>
+''' Watches for the modal boxes that the program shows, records their text and answers them, so
+''' that a test is never left waiting on one.
+''' </summary>
+Public Class Dialogs
+    Implements IDisposable
+    Public ReadOnly Seen As New List(Of String)
+    Public Answer As DialogResult = DialogResult.OK
+    ''' <summary>Called once for each other form that the program shows, while it is open.</summary>
+    Public OnForm As Action(Of Form)
+    Private ReadOnly handled As New HashSet(Of Form)
+    Private WithEvents watch As New Timer
+
+    Public Sub New()
+        watch.Interval = 50
+        watch.Enabled = True
+    End Sub
+
+    Private Sub watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watch.Tick
+        For Each open As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+            If Not open.Visible OrElse handled.Contains(open) Then Continue For
+            If open.GetType().Name = "MessageBoxForm" Then
+                handled.Add(open)
+                Seen.Add(CStr(open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(open)))
+                open.DialogResult = Answer
+            ElseIf OnForm IsNot Nothing AndAlso Not TypeOf open Is MainMenu Then
+                handled.Add(open)
+                OnForm(open)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        watch.Dispose()
+    End Sub
+End Class
