@@ -340,7 +340,8 @@ Partial Class MainMenu
         '
         Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular)
         Me.Label1.Location = New System.Drawing.Point(192, 52)
-        Me.Label1.Size = New System.Drawing.Size(19, 22)
+        ' Mono draws no line of text that does not fit whole, and 14.25 pt needs 24 px.
+        Me.Label1.Size = New System.Drawing.Size(19, 24)
         Me.Label1.Visible = False
         '
         'ToolBar1

@@ -173,6 +173,18 @@ Partial Public Class MainMenu
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        ' The phone raises Click for every tap on a key. Desktop Windows Forms raises DoubleClick
+        ' instead for a quick second tap, so that is handed on as a Click.
+        For Each key As Control In Controls
+            AddHandler key.DoubleClick, AddressOf Key_DoubleClick
+        Next
+        For Each key As Control In SmileyCntx.Controls
+            AddHandler key.DoubleClick, AddressOf Key_DoubleClick
+        Next
+    End Sub
+
+    Private Sub Key_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+        InvokeOnClick(sender, e)
     End Sub
 
     'Form overrides dispose to clean up the component list.

@@ -6,6 +6,8 @@ Imports System.Reflection
 ''' </summary>
 Public Module Ui
     Private Const Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+    Private lastTapped As Control
+    Private lastTap As DateTime
 
     ''' <summary>The folder of the program, where it reads its settings, skins and word list.</summary>
     Public ReadOnly Property ProgramFolder() As String
@@ -27,13 +29,42 @@ Public Module Ui
         GetType(Control).GetMethod(name, Hidden).Invoke(control, New Object() {e})
     End Sub
 
-    ''' <summary>Presses and releases a control, holding it for the given time; Windows Forms raises Click before MouseUp.</summary>
+    ''' <summary>
+    ''' Presses and releases a control, holding it for the given time. As Windows Forms does, a
+    ''' second tap on the same control within the double-click time raises DoubleClick, not Click,
+    ''' and either comes before MouseUp.
+    ''' </summary>
     Public Sub Press(ByVal control As Control, Optional ByVal holdMilliseconds As Integer = 0)
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)
         Raise(control, "OnMouseDown", e)
         If holdMilliseconds > 0 Then Pump(holdMilliseconds)
-        Raise(control, "OnClick", e)
+        Dim second As Boolean = control Is lastTapped AndAlso (DateTime.Now - lastTap).TotalMilliseconds < SystemInformation.DoubleClickTime
+        Raise(control, If(second, "OnDoubleClick", "OnClick"), e)
+        lastTapped = If(second, Nothing, control)
+        lastTap = DateTime.Now
         Raise(control, "OnMouseUp", e)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Presses each control in turn.</summary>
+    Public Sub Tap(ByVal ParamArray controls() As Control)
+        For Each control As Control In controls
+            Press(control)
+        Next
+    End Sub
+
+    ''' <summary>Starts the program as Main does, with the given settings in SmsConfig.cfg.</summary>
+    Public Function StartProgram(Optional ByVal t9 As Boolean = False, Optional ByVal beep As Boolean = False, Optional ByVal square As Boolean = True) As MainMenu
+        IO.File.WriteAllLines(IO.Path.Combine(ProgramFolder, "SmsConfig.cfg"), New String() {t9.ToString(), beep.ToString(), square.ToString()})
+        Dim form As New MainMenu
+        form.Show()
+        Pump(100)
+        Return form
+    End Function
+
+    ''' <summary>Clicks a button of the toolbar.</summary>
+    Public Sub ClickToolbar(ByVal form As MainMenu, ByVal button As ToolBarButton)
+        GetType(ToolBar).GetMethod("OnButtonClick", Hidden).Invoke(form.ToolBar1, New Object() {New ToolBarButtonClickEventArgs(button)})
         Application.DoEvents()
     End Sub
 
