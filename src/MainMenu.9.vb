@@ -187,7 +187,7 @@ Partial Public Class MainMenu
         Dim NewStringtot9 As String
         Dim BeginningSpaceStop As Boolean = False
         Dim LeadingStarter As Boolean = False
-        Do
+        Do While i > -1 And Not BeginningSpaceStop
             ' Only a to z, in either case, count as part of the word. Any other character ends the
             ' backward scan.
             If LeftString.ToLower.Chars(i) = "a" Or LeftString.ToLower.Chars(i) = "b" Or LeftString.ToLower.Chars(i) = "c" Or _
@@ -206,7 +206,7 @@ Partial Public Class MainMenu
             Else
                 BeginningSpaceStop = True
             End If
-        Loop Until BeginningSpaceStop = True Or i = -1
+        Loop
         Dim EndingSpaceStop As Boolean = False
         If RightString.Length <> 0 Then
             ' A letter right after the selection means the caret sits inside a word, and that word

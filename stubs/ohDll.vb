@@ -10,12 +10,13 @@ Namespace ohDll
         End Sub
 
         Public Sub Play()
-            Try
-                Dim player As New System.Media.SoundPlayer(file.Replace("\", IO.Path.DirectorySeparatorChar))
+            Dim local As String = file.Replace("\", IO.Path.DirectorySeparatorChar)
+            If IO.File.Exists(local) Then
+                Dim player As New System.Media.SoundPlayer(local)
                 player.Play()
-            Catch ex As Exception
+            Else
                 Console.Error.Write(ChrW(7))
-            End Try
+            End If
         End Sub
     End Class
 

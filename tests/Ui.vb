@@ -81,15 +81,17 @@ End Module
 
 ''' <summary>
 ''' Watches for the modal boxes that the program shows, records their text and answers them, so
-''' that a test is never left waiting on one.
+''' that a test is never left waiting on one. The steps are done one a time on the program's
+''' other form that is open (the dictionary, the contacts), from its message loop.
 ''' </summary>
 Public Class Dialogs
     Implements IDisposable
     Public ReadOnly Seen As New List(Of String)
     Public Answer As DialogResult = DialogResult.OK
-    ''' <summary>Called once for each other form that the program shows, while it is open.</summary>
-    Public OnForm As Action(Of Form)
+    Public ReadOnly Steps As New Queue(Of Action(Of Form))
     Private ReadOnly handled As New HashSet(Of Form)
+    Private busy As Boolean
+    Private failure As Exception
     Private WithEvents watch As New Timer
 
     Public Sub New()
@@ -98,17 +100,41 @@ Public Class Dialogs
     End Sub
 
     Private Sub watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles watch.Tick
+        Dim other As Form = Nothing
         For Each open As Form In New List(Of Form)(Application.OpenForms.Cast(Of Form)())
             If Not open.Visible OrElse handled.Contains(open) Then Continue For
             If open.GetType().Name = "MessageBoxForm" Then
                 handled.Add(open)
                 Seen.Add(CStr(open.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(open)))
                 open.DialogResult = Answer
-            ElseIf OnForm IsNot Nothing AndAlso Not TypeOf open Is MainMenu Then
-                handled.Add(open)
-                OnForm(open)
+                Return
+            ElseIf Not TypeOf open Is MainMenu Then
+                other = open
             End If
         Next
+        If busy OrElse Steps.Count = 0 OrElse other Is Nothing Then Return
+        busy = True
+        Dim nextStep As Action(Of Form) = Steps.Dequeue()
+        other.BeginInvoke(New MethodInvoker(Sub()
+                                                Try
+                                                    nextStep(other)
+                                                Catch problem As Exception
+                                                    If failure Is Nothing Then failure = problem
+                                                    Steps.Clear()
+                                                    other.Close()
+                                                Finally
+                                                    busy = False
+                                                End Try
+                                            End Sub))
+    End Sub
+
+    ''' <summary>Runs the message loop until every step is done.</summary>
+    Public Sub WaitForSteps()
+        Dim until As DateTime = DateTime.Now.AddSeconds(20)
+        Do While (Steps.Count > 0 OrElse busy) AndAlso DateTime.Now < until
+            Pump(50)
+        Loop
+        If failure IsNot Nothing Then Throw New Exception("A step failed", failure)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
