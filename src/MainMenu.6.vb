@@ -527,7 +527,8 @@ Partial Public Class MainMenu
         TabPosition = True
     End Sub
 
-    Private Sub MainMenu_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    ' On the desktop a form that is active again raises Activated, where the phone raised GotFocus.
+    Private Sub MainMenu_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus, MyBase.Activated
         InputPanel1.Enabled = False
         If fromContacts Then
             fromContacts = False

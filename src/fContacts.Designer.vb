@@ -163,6 +163,8 @@ Partial Class fContacts
         'fContacts
         '
         Me.BackColor = System.Drawing.SystemColors.Highlight
+        Me.ClientSize = New System.Drawing.Size(240, 298)
+        Me.ToolBar2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Controls.Add(Me.butAddCnt)
         Me.Controls.Add(Me.butDn)
         Me.Controls.Add(Me.butUp)
