@@ -564,8 +564,8 @@ Partial Public Class MainMenu
         ' The About and dictionary forms are closed here when focus returns to this form.
         If fromAbout Then
             fromAbout = False
-            fAbout.Close()
-            fAbout.Dispose()
+            Gvars.fAbout.Close()
+            Gvars.fAbout.Dispose()
         End If
         If fromAddDic Then
             fromAddDic = False
@@ -654,8 +654,9 @@ Partial Public Class MainMenu
             MessageBeep(1)
         End If
 
-        fAbout = New fAbout
-        fAbout.Show()
+        ' In full, since fAbout alone names the form's default instance (My.Forms) on the desktop.
+        Gvars.fAbout = New fAbout
+        Gvars.fAbout.Show()
     End Function
 
     Private Function MenuClear_Click()
