@@ -107,9 +107,7 @@ Public Class ContactsTests
             Press(form.ButSend)
             Pump(200)
             Assert.Equal(New String() {"To: +440777", "To: 0888"}, File.ReadAllLines(Outbox).Where(Function(l) l.StartsWith("To: ")).ToArray())
-            For Each bubble In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is MainMenu).ToArray()
-                bubble.Close()
-            Next
+            CloseNotifications()
         End Using
     End Sub
 

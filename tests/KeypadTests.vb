@@ -177,14 +177,17 @@ Public Class KeypadTests
         End Using
     End Sub
 
-    ''' <summary>The caret stops at both ends; Delete at the start removes nothing and Delete on a selection removes just that.</summary>
+    ''' <summary>Holding Left/Right repeats and the caret stops at both ends; Delete at the start removes nothing, and on a selection removes just that.</summary>
     <Fact>
     Public Sub CaretStopsAtTheEndsAndDeleteTakesTheSelection()
         Using form = StartProgram()
-            Tap(form.ButOne, form.ButTwo, form.ButThree, form.ButLeft, form.ButLeft, form.ButLeft, form.ButLeft, form.ButDelete)
+            Tap(form.ButOne, form.ButTwo, form.ButThree)
+            Press(form.ButLeft, Hold)
+            Press(form.ButDelete)
             Assert.Equal("123", form.TelNumber.Text)
             Assert.Equal(0, form.TelNumber.SelectionStart)
-            Tap(form.ButRight, form.ButRight, form.ButRight, form.ButRight, form.ButDelete)
+            Press(form.ButRight, Hold)
+            Press(form.ButDelete)
             Assert.Equal("12", form.TelNumber.Text)
             Press(form.ButTab)
             Press(form.ButFour, Hold)

@@ -149,9 +149,7 @@ Public Class ToolbarTests
             Pump(200)
             Assert.Equal("WXYZ-9876", Field(form, "regkey"))
             Assert.False(CBool(Field(form, "IsRegistered")))
-            For Each bubble In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is MainMenu).ToArray()
-                bubble.Close()
-            Next
+            CloseNotifications()
         End Using
         Using form = StartProgram()
             Assert.Equal("WXYZ-9876", Field(form, "regkey"))

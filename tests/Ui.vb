@@ -68,6 +68,13 @@ Public Module Ui
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Closes the notifications that sending left open.</summary>
+    Public Sub CloseNotifications()
+        For Each bubble In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is MainMenu).ToArray()
+            bubble.Close()
+        Next
+    End Sub
+
     ''' <summary>Reads a field of the form that the program keeps to itself.</summary>
     Public Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, Hidden).GetValue(target)
