@@ -357,6 +357,7 @@ Partial Class MainMenu
         Me.ToolBar1.Buttons.Add(Me.MenuExit)
         Me.ToolBar1.Buttons.Add(Me.MenuRegister)
         Me.ToolBar1.ImageList = Me.ImageList1
+        ' The phone shows the toolbar below the form, on a 240 x 320 screen; the desktop docks it on top.
         Me.ToolBar1.Dock = System.Windows.Forms.DockStyle.Bottom
         '
         'MenuSkin

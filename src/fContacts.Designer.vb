@@ -164,6 +164,7 @@ Partial Class fContacts
         '
         Me.BackColor = System.Drawing.SystemColors.Highlight
         Me.ClientSize = New System.Drawing.Size(240, 298)
+        ' The phone shows the toolbar below the form, on a 240 x 320 screen; the desktop docks it on top.
         Me.ToolBar2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Controls.Add(Me.butAddCnt)
         Me.Controls.Add(Me.butDn)

@@ -22,7 +22,15 @@ Public Class fContacts
     Sub New()
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
+        ' As in MainMenu, a quick second tap raises DoubleClick on the desktop and is handed on as a
+        ' Click.
+        For Each button As Control In Controls
+            AddHandler button.DoubleClick, AddressOf Button_DoubleClick
+        Next
+    End Sub
 
+    Private Sub Button_DoubleClick(ByVal sender As Object, ByVal e As EventArgs)
+        InvokeOnClick(sender, e)
     End Sub
 
     ''' <summary>
