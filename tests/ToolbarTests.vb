@@ -155,6 +155,7 @@ Public Class ToolbarTests
             Assert.Equal("WXYZ-9876", Field(form, "regkey"))
             Assert.False(CBool(Field(form, "IsRegistered")))
         End Using
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\1HandSms")
     End Sub
 
     ''' <summary>Settings: a line other than exactly "False", or a missing line, turns the setting on; no file leaves them as they are.</summary>
