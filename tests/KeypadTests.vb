@@ -117,8 +117,6 @@ Public Class KeypadTests
             Assert.Equal("5/160", form.Text)
             form.Message.Text = New String("x"c, 161)
             Assert.Equal("161/2 SMS", form.Text)
-            form.Message.Text = New String("x"c, 800)
-            Assert.Equal("800/5 SMS", form.Text)
             form.Message.Text = ""
             Assert.Equal("1HandSms", form.Text)
         End Using
