@@ -54,8 +54,8 @@ Namespace InTheHand.PocketOutlook
             Dim file As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(OutlookApplication).Assembly.Location), "Contacts.txt")
             If Not IO.File.Exists(file) Then Return
             For Each line As String In IO.File.ReadAllLines(file)
-                Dim fields() As String = line.Split("|"c)
                 If line.Trim() = "" Then Continue For
+                Dim fields() As String = line.Split("|"c)
                 Dim item As New Contact
                 item.Oid = Contacts.Items.Count + 1
                 item.FileAs = fields(0).Trim()
