@@ -144,7 +144,6 @@ Partial Public Class MainMenu
             InsertText(":", "Message")
             InsertText("-", "Message")
             InsertText("x", "Message")
-            InsertText("x", "Message")
         End If
 
     End Sub

@@ -106,6 +106,9 @@ Public Class KeypadTests
             Press(form.ButSm1)
             Assert.Equal(":-)", form.Message.Text)
             Assert.False(form.SmileyCntx.Visible)
+            ClickToolbar(form, form.MenuSmiley)
+            Press(form.ButSm9)
+            Assert.Equal(":-):-x", form.Message.Text)
         End Using
     End Sub
 
