@@ -80,11 +80,11 @@ Partial Public Class MainMenu
             MsgBox("Please enter a Message ...")
         Else
             'Sends the message
+            MsgSent = True
             For b = 0 To TelNumList.Count - 1 ' for each number send the sms
                 MesTxt = Message.Text
-                ' MsgSent is overwritten on each pass, so only the last number's result decides
-                ' whether the sent notice is shown.
-                MsgSent = ohDll.SMS.SendMessage(TelNumList.Item(b + 1), MesTxt)
+                ' Every number is sent; the sent notice is shown only when all of them were sent.
+                MsgSent = ohDll.SMS.SendMessage(TelNumList.Item(b + 1), MesTxt) And MsgSent
             Next
 
             If MsgSent = True Then
