@@ -72,6 +72,7 @@ Partial Public Class MainMenu
                     ButLeft.Image.Dispose()
                     ButRight.Image.Dispose()
                     ButCaps.Image.Dispose()
+                    ButDelete.Image.Dispose()
                     invButOne.Image.Dispose()
                     invButTwo.Image.Dispose()
                     invButThree.Image.Dispose()
@@ -91,6 +92,7 @@ Partial Public Class MainMenu
                     invButLeft.Image.Dispose()
                     invButRight.Image.Dispose()
                     invButCaps.Image.Dispose()
+                    invButDelete.Image.Dispose()
                 End If : Dim FileVar = Path + "/Skins/Round/"
                 ' Progress rises by 2 for each image. The 22 normal images take it from 2 to 44,
                 ' the 20 inverts from 46 to 84, and layout and stacking fill 86 to 100. The bar
@@ -258,6 +260,7 @@ Partial Public Class MainMenu
                     ButLeft.Image.Dispose()
                     ButRight.Image.Dispose()
                     ButCaps.Image.Dispose()
+                    ButDelete.Image.Dispose()
                     'Inverts
                     invButOne.Image.Dispose()
                     invButTwo.Image.Dispose()
@@ -278,6 +281,7 @@ Partial Public Class MainMenu
                     invButLeft.Image.Dispose()
                     invButRight.Image.Dispose()
                     invButCaps.Image.Dispose()
+                    invButDelete.Image.Dispose()
                 End If : Dim FileVar = Path + "/Skins/Square/"
                 progSplash.Value = 2 : BackGround.Image = New Bitmap(FileVar.ToString & "Background" & ".gif")
                 ' Images load in the same order and with the same file names as the round set, so
