@@ -62,8 +62,8 @@ Public Class fContacts
     End Sub
 
     ''' <summary>
-    ''' The Outlook session and the filtered item collection are released when the form closes. If
-    ''' any Dispose call throws, the ones after it do not run.
+    ''' The Outlook session, the filtered item collection and the nine skin bitmaps are released
+    ''' when the form closes. If any Dispose call throws, the ones after it do not run.
     ''' </summary>
     Private Sub fContacts_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ListBox1.Dispose()
@@ -74,6 +74,15 @@ Public Class fContacts
         butRmvCnt.Dispose()
         butUp.Dispose()
         butDn.Dispose()
+        Background.Image?.Dispose()
+        butAddCnt.Image?.Dispose()
+        butRmvCnt.Image?.Dispose()
+        butUp.Image?.Dispose()
+        butDn.Image?.Dispose()
+        invAddCnt.Image?.Dispose()
+        invRmvCnt.Image?.Dispose()
+        invUp.Image?.Dispose()
+        invDn.Image?.Dispose()
 
     End Sub
 
@@ -119,6 +128,7 @@ Public Class fContacts
                 invUp.Visible = False
                 invDn.Location = New System.Drawing.Point(191, 224)
                 invDn.Size = New System.Drawing.Size(36, 36)
+                invDn.Visible = False
                 ' Background goes to the back, then later calls land on top. ListBox1 spans y 20
                 ' to 230, so bringing it forward after the bottom buttons lets it cover their top
                 ' 7 pixels, which start at y 223.
@@ -173,6 +183,7 @@ Public Class fContacts
                 invUp.Visible = False
                 invDn.Location = New System.Drawing.Point(191, 224)
                 invDn.Size = New System.Drawing.Size(36, 36)
+                invDn.Visible = False
                 Background.Visible = True    'draw order  
                 Background.SendToBack()
                 butAddCnt.BringToFront()
