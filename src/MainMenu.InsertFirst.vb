@@ -6,10 +6,7 @@ Imports System.Media
 
 Partial Public Class MainMenu
     Inherits System.Windows.Forms.Form
-#Region "Top= 96 , Left = 8 , size= 72,50  LCD Monitor "
-
-#End Region
-#Region " Top = 100, Left = 8, Size = 10,20 , LED State "
+#Region " InsertFirst "
 
 
 

@@ -248,7 +248,7 @@ Partial Public Class MainMenu
 #Region " Two "
 
     ' #### LatchBoxTwo Code #### '
-#Region "TwoButtonMouseDown"
+#Region "TwoButtonClick"
     ' 
 
     Private Sub ButTwo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButTwo.Click
@@ -432,7 +432,7 @@ Partial Public Class MainMenu
 #Region " Three "
 
     ' #### LatchBoxThree Code #### '
-#Region "ThreeButtonMouseDown"
+#Region "ThreeButtonClick"
 
     ''' <summary>
     ''' Key 3 cycles d, e, f, 3, è, é, ë, ê, and press 9 wraps back to d.
@@ -574,7 +574,7 @@ Partial Public Class MainMenu
 #Region " Four "
 
     ' #### LatchBoxFour Code #### '
-#Region "FourButtonMouseDown"
+#Region "FourButtonClick"
 
 
     ''' <summary>
@@ -715,7 +715,7 @@ Partial Public Class MainMenu
 #Region " Five "
 
     ' #### LatchBoxFive Code #### '
-#Region "FiveButtonMouseDown"
+#Region "FiveButtonClick"
 
     ''' <summary>
     ''' Key 5 has only five entries, j, k, l, 5 and £, so press 6 wraps back to j.
@@ -820,7 +820,7 @@ Partial Public Class MainMenu
 #Region " Six "
 
     ' #### LatchBoxSix Code #### '
-#Region "SixButtonMouseDown"
+#Region "SixButtonClick"
 
     ''' <summary>
     ''' Key 6 cycles m, n, o, 6, ö, ô, ò, ó, ø, ñ, and press 11 wraps back to m.

@@ -1,9 +1,6 @@
 Partial Public Class MainMenu
     Inherits System.Windows.Forms.Form
 
-#Region "Vars"
-#End Region
-
     Private Sub ButSix_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ButSix.MouseDown
         ' The inverted image is shown and raised over the normal button while the key is held, and
         ' hidden again on release.
@@ -521,7 +518,7 @@ Partial Public Class MainMenu
     Function LeftButCode()
         If Beep = True Then MessageBeep(1)
         If TabPosition = False Then
-            MoveInputCuror(-1, "TelNumber")
+            MoveInputCursor(-1, "TelNumber")
         ElseIf TabPosition = True Then
             If T9 = True Then
                 initt9()
@@ -545,9 +542,9 @@ Partial Public Class MainMenu
                 ' back two places so it never lands between CR and LF. Example: "ab"+CrLf+"c" with
                 ' the caret at 4 gives "ab"+CrLf, so the caret moves to 2.
                 If MyString.EndsWith(vbCrLf) Then
-                    MoveInputCuror(-2, "Message")
+                    MoveInputCursor(-2, "Message")
                 Else
-                    MoveInputCuror(-1, "Message")
+                    MoveInputCursor(-1, "Message")
                 End If
             End If
         End If
@@ -581,7 +578,7 @@ Partial Public Class MainMenu
     Function RightButCode()
         If Beep = True Then MessageBeep(1)
         If TabPosition = False Then
-            MoveInputCuror(1, "TelNumber")
+            MoveInputCursor(1, "TelNumber")
         ElseIf TabPosition = True Then
             Dim j As Integer
             j = Message.SelectionStart
@@ -604,9 +601,9 @@ Partial Public Class MainMenu
                 ' caret moves by 2 to 4 and skips the whole line break.
                 MyString = Strings.Right(i, i.Length - j)
                 If MyString.StartsWith(vbCrLf) Then
-                    MoveInputCuror(2, "Message")
+                    MoveInputCursor(2, "Message")
                 Else
-                    MoveInputCuror(1, "Message")
+                    MoveInputCursor(1, "Message")
                 End If
 
             End If

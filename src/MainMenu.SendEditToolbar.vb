@@ -467,7 +467,7 @@ Partial Public Class MainMenu
 
     End Sub
 
-    Private Sub MoveInputCuror(ByVal moveAmount As Integer, ByVal WhichWindow As String)
+    Private Sub MoveInputCursor(ByVal moveAmount As Integer, ByVal WhichWindow As String)
 
         If WhichWindow = "Message" Then
 

@@ -12,7 +12,7 @@ Imports OpenNETCF.Win32
 Partial Public Class MainMenu
     Inherits System.Windows.Forms.Form
 
-#Region "Funtions/Subs"
+#Region "Functions/Subs"
     ''' <summary>
     ''' Loads the skin chosen by Skin. False loads the round set from Path\Skins\Round and True
     ''' loads the square set from Path\Skins\Square. A set is a background, the To label, 20 keys,
