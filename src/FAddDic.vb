@@ -29,38 +29,38 @@ Public Class FAddDic
         ' Empty input is ignored and the dialog stays open.
         If insWord.Text.Length = 0 Then Exit Sub
 
-        Dim dmyI, selS As Integer
+        Dim i, selS As Integer
         Dim outCom As String
-        Dim dmyB As Boolean
+        Dim invalidChar As Boolean
         Dim newWord As String
 
-        dmyI = 0
+        i = 0
         newWord = ""
         ' The caret position is kept so a rejected word can be edited where the user left off.
         selS = insWord.SelectionStart
-        dmyB = False
+        invalidChar = False
 
         'check entries
         newWord = insWord.Text
         ' Any character outside a-z after lowercasing marks the word invalid, so upper case is
         ' accepted but digits, spaces and accented letters are rejected.
-        For dmyI = 0 To newWord.Length - 1
-            If Not newWord.ToLower.Chars(dmyI) = "a" And Not newWord.ToLower.Chars(dmyI) = "b" And Not newWord.ToLower.Chars(dmyI) = "c" And _
-               Not newWord.ToLower.Chars(dmyI) = "d" And Not newWord.ToLower.Chars(dmyI) = "e" And Not newWord.ToLower.Chars(dmyI) = "f" And _
-               Not newWord.ToLower.Chars(dmyI) = "g" And Not newWord.ToLower.Chars(dmyI) = "h" And Not newWord.ToLower.Chars(dmyI) = "i" And _
-               Not newWord.ToLower.Chars(dmyI) = "j" And Not newWord.ToLower.Chars(dmyI) = "k" And Not newWord.ToLower.Chars(dmyI) = "l" And _
-               Not newWord.ToLower.Chars(dmyI) = "m" And Not newWord.ToLower.Chars(dmyI) = "n" And Not newWord.ToLower.Chars(dmyI) = "o" And _
-               Not newWord.ToLower.Chars(dmyI) = "p" And Not newWord.ToLower.Chars(dmyI) = "q" And Not newWord.ToLower.Chars(dmyI) = "r" And _
-               Not newWord.ToLower.Chars(dmyI) = "s" And Not newWord.ToLower.Chars(dmyI) = "t" And Not newWord.ToLower.Chars(dmyI) = "u" And _
-               Not newWord.ToLower.Chars(dmyI) = "v" And Not newWord.ToLower.Chars(dmyI) = "w" And Not newWord.ToLower.Chars(dmyI) = "x" And _
-               Not newWord.ToLower.Chars(dmyI) = "y" And Not newWord.ToLower.Chars(dmyI) = "z" Then
+        For i = 0 To newWord.Length - 1
+            If Not newWord.ToLower.Chars(i) = "a" And Not newWord.ToLower.Chars(i) = "b" And Not newWord.ToLower.Chars(i) = "c" And _
+               Not newWord.ToLower.Chars(i) = "d" And Not newWord.ToLower.Chars(i) = "e" And Not newWord.ToLower.Chars(i) = "f" And _
+               Not newWord.ToLower.Chars(i) = "g" And Not newWord.ToLower.Chars(i) = "h" And Not newWord.ToLower.Chars(i) = "i" And _
+               Not newWord.ToLower.Chars(i) = "j" And Not newWord.ToLower.Chars(i) = "k" And Not newWord.ToLower.Chars(i) = "l" And _
+               Not newWord.ToLower.Chars(i) = "m" And Not newWord.ToLower.Chars(i) = "n" And Not newWord.ToLower.Chars(i) = "o" And _
+               Not newWord.ToLower.Chars(i) = "p" And Not newWord.ToLower.Chars(i) = "q" And Not newWord.ToLower.Chars(i) = "r" And _
+               Not newWord.ToLower.Chars(i) = "s" And Not newWord.ToLower.Chars(i) = "t" And Not newWord.ToLower.Chars(i) = "u" And _
+               Not newWord.ToLower.Chars(i) = "v" And Not newWord.ToLower.Chars(i) = "w" And Not newWord.ToLower.Chars(i) = "x" And _
+               Not newWord.ToLower.Chars(i) = "y" And Not newWord.ToLower.Chars(i) = "z" Then
 
-                dmyB = True
+                invalidChar = True
             End If
 
         Next
 
-        If dmyB Then
+        If invalidChar Then
             MsgBox("Accepted characters are A-Z")
             insWord.Focus()
             insWord.SelectionStart = selS
@@ -71,15 +71,15 @@ Public Class FAddDic
         outCom = ""
         ' Maps each letter to its phone keypad digit, with 7 and 9 taking four letters each. The
         ' check above guarantees one digit per letter, so "Hello" gives "43556".
-        For dmyI = 0 To insWord.Text.Length - 1
-            If insWord.Text.ToLower.Chars(dmyI) = "a" Or insWord.Text.ToLower.Chars(dmyI) = "b" Or insWord.Text.ToLower.Chars(dmyI) = "c" Then outCom &= "2".ToString
-            If insWord.Text.ToLower.Chars(dmyI) = "d" Or insWord.Text.ToLower.Chars(dmyI) = "e" Or insWord.Text.ToLower.Chars(dmyI) = "f" Then outCom &= "3".ToString
-            If insWord.Text.ToLower.Chars(dmyI) = "g" Or insWord.Text.ToLower.Chars(dmyI) = "h" Or insWord.Text.ToLower.Chars(dmyI) = "i" Then outCom &= "4".ToString
-            If insWord.Text.ToLower.Chars(dmyI) = "j" Or insWord.Text.ToLower.Chars(dmyI) = "k" Or insWord.Text.ToLower.Chars(dmyI) = "l" Then outCom &= "5".ToString
-            If insWord.Text.ToLower.Chars(dmyI) = "m" Or insWord.Text.ToLower.Chars(dmyI) = "n" Or insWord.Text.ToLower.Chars(dmyI) = "o" Then outCom &= "6".ToString
-            If insWord.Text.ToLower.Chars(dmyI) = "p" Or insWord.Text.ToLower.Chars(dmyI) = "q" Or insWord.Text.ToLower.Chars(dmyI) = "r" Or insWord.Text.ToLower.Chars(dmyI) = "s" Then outCom &= "7".ToString
-            If insWord.Text.ToLower.Chars(dmyI) = "t" Or insWord.Text.ToLower.Chars(dmyI) = "u" Or insWord.Text.ToLower.Chars(dmyI) = "v" Then outCom &= "8".ToString
-            If insWord.Text.ToLower.Chars(dmyI) = "w" Or insWord.Text.ToLower.Chars(dmyI) = "x" Or insWord.Text.ToLower.Chars(dmyI) = "y" Or insWord.Text.ToLower.Chars(dmyI) = "z" Then outCom &= "9".ToString
+        For i = 0 To insWord.Text.Length - 1
+            If insWord.Text.ToLower.Chars(i) = "a" Or insWord.Text.ToLower.Chars(i) = "b" Or insWord.Text.ToLower.Chars(i) = "c" Then outCom &= "2".ToString
+            If insWord.Text.ToLower.Chars(i) = "d" Or insWord.Text.ToLower.Chars(i) = "e" Or insWord.Text.ToLower.Chars(i) = "f" Then outCom &= "3".ToString
+            If insWord.Text.ToLower.Chars(i) = "g" Or insWord.Text.ToLower.Chars(i) = "h" Or insWord.Text.ToLower.Chars(i) = "i" Then outCom &= "4".ToString
+            If insWord.Text.ToLower.Chars(i) = "j" Or insWord.Text.ToLower.Chars(i) = "k" Or insWord.Text.ToLower.Chars(i) = "l" Then outCom &= "5".ToString
+            If insWord.Text.ToLower.Chars(i) = "m" Or insWord.Text.ToLower.Chars(i) = "n" Or insWord.Text.ToLower.Chars(i) = "o" Then outCom &= "6".ToString
+            If insWord.Text.ToLower.Chars(i) = "p" Or insWord.Text.ToLower.Chars(i) = "q" Or insWord.Text.ToLower.Chars(i) = "r" Or insWord.Text.ToLower.Chars(i) = "s" Then outCom &= "7".ToString
+            If insWord.Text.ToLower.Chars(i) = "t" Or insWord.Text.ToLower.Chars(i) = "u" Or insWord.Text.ToLower.Chars(i) = "v" Then outCom &= "8".ToString
+            If insWord.Text.ToLower.Chars(i) = "w" Or insWord.Text.ToLower.Chars(i) = "x" Or insWord.Text.ToLower.Chars(i) = "y" Or insWord.Text.ToLower.Chars(i) = "z" Then outCom &= "9".ToString
         Next
         'create db connection
         Dim sqlDic As New SqlCeConnection()

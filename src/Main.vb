@@ -59,7 +59,7 @@ Partial Public Class MainMenu
         Catch ex As SqlCeException
             ShowErrors(ex)
         End Try
-        Dim bxListX As Boolean = False
+        Dim prefixFound As Boolean = False
 
         If shrdcount = 0 Then
             var = ""
@@ -68,12 +68,12 @@ Partial Public Class MainMenu
             sg = New SqlCeCommand("Select ID From " & Tb1 & " Where (ID Like '" & strkey & "%')", cnn2)
             var = sg.ExecuteScalar()
             If Not var = "" Then shrdcount = 1
-            If shrdcount > 0 Then bxListX = True
+            If shrdcount > 0 Then prefixFound = True
         End If
 
 
 
-            If bxListX Then
+            If prefixFound Then
                 ' Each step below looks for IDs exactly N digits longer than the key, with N
                 ' running from 1 to 18, and stops at the first N that matches, so the shortest
                 ' completions are offered. The length bounds keep the whole pattern at 20

@@ -210,29 +210,29 @@ Public Class fContacts
         Try
             Dim Sts As Boolean
             Dim Num As String
-            Dim Mob As String
+            Dim ContactName As String
             ' Everything below throws if nothing is selected, because SelectedItem is then
             ' Nothing. The empty Catch swallows it, so the tap does nothing and shows no message.
-            Mob = ListBox1.SelectedItem.ToString
+            ContactName = ListBox1.SelectedItem.ToString
             ' The selected item's text has every digit, ';' and '+' stripped, leaving the name
             ' part. For example, "Ann Lee;+4412" becomes "Ann Lee".
-            Mob = Replace(Mob, "0", "")
-            Mob = Replace(Mob, "1", "")
-            Mob = Replace(Mob, "2", "")
-            Mob = Replace(Mob, "3", "")
-            Mob = Replace(Mob, "4", "")
-            Mob = Replace(Mob, "5", "")
-            Mob = Replace(Mob, "6", "")
-            Mob = Replace(Mob, "7", "")
-            Mob = Replace(Mob, "8", "")
-            Mob = Replace(Mob, "9", "")
-            Mob = Replace(Mob, "0", "")
-            Mob = Replace(Mob, ";", "")
-            Mob = Replace(Mob, "+", "")
+            ContactName = Replace(ContactName, "0", "")
+            ContactName = Replace(ContactName, "1", "")
+            ContactName = Replace(ContactName, "2", "")
+            ContactName = Replace(ContactName, "3", "")
+            ContactName = Replace(ContactName, "4", "")
+            ContactName = Replace(ContactName, "5", "")
+            ContactName = Replace(ContactName, "6", "")
+            ContactName = Replace(ContactName, "7", "")
+            ContactName = Replace(ContactName, "8", "")
+            ContactName = Replace(ContactName, "9", "")
+            ContactName = Replace(ContactName, "0", "")
+            ContactName = Replace(ContactName, ";", "")
+            ContactName = Replace(ContactName, "+", "")
             ' This gives " 'name' <mobile>" with a leading space, e.g. " 'Ann Lee' <+4412>".
             ' SelectedValue is MobileTelephoneNumber because of ValueMember. butRmvCnt_Click
             ' builds the same text the same way, so change both together.
-            Num = (" '" + Mob + "'" + " <" + ListBox1.SelectedValue.ToString + ">").ToString
+            Num = (" '" + ContactName + "'" + " <" + ListBox1.SelectedValue.ToString + ">").ToString
             Sts = (AddMob(Num))
             ' The confirmation appears only when AddMob returns True. A False result passes
             ' silently.
@@ -260,24 +260,24 @@ Public Class fContacts
         Try
             Dim Sts As Boolean
             Dim Num As String
-            Dim Mob As String
-            Mob = ListBox1.SelectedItem.ToString
-            Mob = Replace(Mob, "0", "")
-            Mob = Replace(Mob, "1", "")
-            Mob = Replace(Mob, "2", "")
-            Mob = Replace(Mob, "3", "")
-            Mob = Replace(Mob, "4", "")
-            Mob = Replace(Mob, "5", "")
-            Mob = Replace(Mob, "6", "")
-            Mob = Replace(Mob, "7", "")
-            Mob = Replace(Mob, "8", "")
-            Mob = Replace(Mob, "9", "")
-            Mob = Replace(Mob, "0", "")
-            Mob = Replace(Mob, ";", "")
-            Mob = Replace(Mob, "+", "")
+            Dim ContactName As String
+            ContactName = ListBox1.SelectedItem.ToString
+            ContactName = Replace(ContactName, "0", "")
+            ContactName = Replace(ContactName, "1", "")
+            ContactName = Replace(ContactName, "2", "")
+            ContactName = Replace(ContactName, "3", "")
+            ContactName = Replace(ContactName, "4", "")
+            ContactName = Replace(ContactName, "5", "")
+            ContactName = Replace(ContactName, "6", "")
+            ContactName = Replace(ContactName, "7", "")
+            ContactName = Replace(ContactName, "8", "")
+            ContactName = Replace(ContactName, "9", "")
+            ContactName = Replace(ContactName, "0", "")
+            ContactName = Replace(ContactName, ";", "")
+            ContactName = Replace(ContactName, "+", "")
             ' This must match the text built in butAddCnt_Click for the same contact, or RemoveMob
             ' is handed a different string than AddMob got.
-            Num = (" '" + Mob + "'" + " <" + ListBox1.SelectedValue.ToString + ">").ToString
+            Num = (" '" + ContactName + "'" + " <" + ListBox1.SelectedValue.ToString + ">").ToString
             Sts = (RemoveMob(Num))
             If Sts = True Then
                 MsgBox(ListBox1.SelectedItem.ToString + " has been removed from the send list.")
@@ -355,16 +355,16 @@ Public Class fContacts
 
     Private Sub butcde_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCde.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' Items are scanned in list order, and the first one whose text starts with c, d or e,
             ' ignoring case, is selected. Empty text gives "" from Mid and never matches. If
             ' nothing matches, the selection is left unchanged.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "c" Or TempVar2 = "d" Or TempVar2 = "e" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "c" Or FirstLetter = "d" Or FirstLetter = "e" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
@@ -376,14 +376,14 @@ Public Class fContacts
 
     Private Sub butfgh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butFgh.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' This is the same scan as butcde_Click, for f, g or h.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "f" Or TempVar2 = "g" Or TempVar2 = "h" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "f" Or FirstLetter = "g" Or FirstLetter = "h" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
@@ -395,14 +395,14 @@ Public Class fContacts
 
     Private Sub butijk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butIjk.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' This is the same scan, for i, j or k.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "i" Or TempVar2 = "j" Or TempVar2 = "k" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "i" Or FirstLetter = "j" Or FirstLetter = "k" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
@@ -414,14 +414,14 @@ Public Class fContacts
 
     Private Sub butlmn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butLmn.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' This is the same scan, for l, m or n.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "l" Or TempVar2 = "m" Or TempVar2 = "n" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "l" Or FirstLetter = "m" Or FirstLetter = "n" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
@@ -433,14 +433,14 @@ Public Class fContacts
 
     Private Sub butopq_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butOpq.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' This is the same scan, for o, p or q.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "o" Or TempVar2 = "p" Or TempVar2 = "q" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "o" Or FirstLetter = "p" Or FirstLetter = "q" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
@@ -452,14 +452,14 @@ Public Class fContacts
 
     Private Sub butrst_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRst.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' This is the same scan, for r, s or t.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "r" Or TempVar2 = "s" Or TempVar2 = "t" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "r" Or FirstLetter = "s" Or FirstLetter = "t" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
@@ -471,14 +471,14 @@ Public Class fContacts
 
     Private Sub butuvw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butUvw.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' This is the same scan, for u, v or w.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "u" Or TempVar2 = "v" Or TempVar2 = "w" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "u" Or FirstLetter = "v" Or FirstLetter = "w" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
@@ -490,14 +490,14 @@ Public Class fContacts
 
     Private Sub butxyz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butXyz.Click
         Try
-            Dim TempVar1 As String
-            Dim TempVar2 As String
+            Dim ItemText As String
+            Dim FirstLetter As String
             Dim Z As Integer
             ' This is the same scan, for x, y or z.
             For Z = 0 To ListBox1.Items.Count - 1
-                TempVar1 = ListBox1.Items.Item(Z).ToString
-                TempVar2 = Mid(TempVar1, 1, 1).ToLower
-                If TempVar2 = "x" Or TempVar2 = "y" Or TempVar2 = "z" Then
+                ItemText = ListBox1.Items.Item(Z).ToString
+                FirstLetter = Mid(ItemText, 1, 1).ToLower
+                If FirstLetter = "x" Or FirstLetter = "y" Or FirstLetter = "z" Then
                     ListBox1.SelectedIndex = Z
                     Exit For
                 End If
