@@ -72,14 +72,14 @@ Public Class FAddDic
         ' Maps each letter to its phone keypad digit, with 7 and 9 taking four letters each. The
         ' check above guarantees one digit per letter, so "Hello" gives "43556".
         For i = 0 To insWord.Text.Length - 1
-            If insWord.Text.ToLower.Chars(i) = "a" Or insWord.Text.ToLower.Chars(i) = "b" Or insWord.Text.ToLower.Chars(i) = "c" Then outCom &= "2".ToString
-            If insWord.Text.ToLower.Chars(i) = "d" Or insWord.Text.ToLower.Chars(i) = "e" Or insWord.Text.ToLower.Chars(i) = "f" Then outCom &= "3".ToString
-            If insWord.Text.ToLower.Chars(i) = "g" Or insWord.Text.ToLower.Chars(i) = "h" Or insWord.Text.ToLower.Chars(i) = "i" Then outCom &= "4".ToString
-            If insWord.Text.ToLower.Chars(i) = "j" Or insWord.Text.ToLower.Chars(i) = "k" Or insWord.Text.ToLower.Chars(i) = "l" Then outCom &= "5".ToString
-            If insWord.Text.ToLower.Chars(i) = "m" Or insWord.Text.ToLower.Chars(i) = "n" Or insWord.Text.ToLower.Chars(i) = "o" Then outCom &= "6".ToString
-            If insWord.Text.ToLower.Chars(i) = "p" Or insWord.Text.ToLower.Chars(i) = "q" Or insWord.Text.ToLower.Chars(i) = "r" Or insWord.Text.ToLower.Chars(i) = "s" Then outCom &= "7".ToString
-            If insWord.Text.ToLower.Chars(i) = "t" Or insWord.Text.ToLower.Chars(i) = "u" Or insWord.Text.ToLower.Chars(i) = "v" Then outCom &= "8".ToString
-            If insWord.Text.ToLower.Chars(i) = "w" Or insWord.Text.ToLower.Chars(i) = "x" Or insWord.Text.ToLower.Chars(i) = "y" Or insWord.Text.ToLower.Chars(i) = "z" Then outCom &= "9".ToString
+            If insWord.Text.ToLower.Chars(i) = "a" Or insWord.Text.ToLower.Chars(i) = "b" Or insWord.Text.ToLower.Chars(i) = "c" Then outCom &= "2"
+            If insWord.Text.ToLower.Chars(i) = "d" Or insWord.Text.ToLower.Chars(i) = "e" Or insWord.Text.ToLower.Chars(i) = "f" Then outCom &= "3"
+            If insWord.Text.ToLower.Chars(i) = "g" Or insWord.Text.ToLower.Chars(i) = "h" Or insWord.Text.ToLower.Chars(i) = "i" Then outCom &= "4"
+            If insWord.Text.ToLower.Chars(i) = "j" Or insWord.Text.ToLower.Chars(i) = "k" Or insWord.Text.ToLower.Chars(i) = "l" Then outCom &= "5"
+            If insWord.Text.ToLower.Chars(i) = "m" Or insWord.Text.ToLower.Chars(i) = "n" Or insWord.Text.ToLower.Chars(i) = "o" Then outCom &= "6"
+            If insWord.Text.ToLower.Chars(i) = "p" Or insWord.Text.ToLower.Chars(i) = "q" Or insWord.Text.ToLower.Chars(i) = "r" Or insWord.Text.ToLower.Chars(i) = "s" Then outCom &= "7"
+            If insWord.Text.ToLower.Chars(i) = "t" Or insWord.Text.ToLower.Chars(i) = "u" Or insWord.Text.ToLower.Chars(i) = "v" Then outCom &= "8"
+            If insWord.Text.ToLower.Chars(i) = "w" Or insWord.Text.ToLower.Chars(i) = "x" Or insWord.Text.ToLower.Chars(i) = "y" Or insWord.Text.ToLower.Chars(i) = "z" Then outCom &= "9"
         Next
         'create db connection
         Dim sqlDic As New SqlCeConnection()
@@ -151,7 +151,7 @@ Public Class FAddDic
 
             ' Native error 25016 is reported as a duplicate entry. Every other error shows the
             ' full detail text.
-            If err.NativeError.ToString = "25016" Then
+            If err.NativeError = 25016 Then
                 MsgBox("Entry already exists.")
             Else
                 System.Windows.Forms.MessageBox.Show(bld.ToString())

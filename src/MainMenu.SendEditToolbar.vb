@@ -5,14 +5,13 @@ Partial Public Class MainMenu
         ' Commits any letter still waiting on the multi-tap timer, so it is part of the message
         ' text read below.
         InsertOldTimer2("ButSendMsg")
-        Dim b, c, x, y As Int32
+        Dim b, c, x As Int32
         Dim MesTxt As String
         Dim TelNumList As New Collection
         Dim TelNumb As String = ""
         b = 0
         c = 0
         x = 0
-        y = 0
         TelNumb = TelNumber.Text
 
         TelNumb = Replace(TelNumb, " ", "")
@@ -72,7 +71,6 @@ Partial Public Class MainMenu
         Loop
 
         Dim TxTit As String
-        Dim DaysString As String
 
         If TelNumList.Count = 0 Then
             MsgBox("Please enter a number ...")
@@ -97,10 +95,6 @@ Partial Public Class MainMenu
                                 + "<input type=button name='cmd:3' value='OK'> </p></body></html>")
 
                 Num_msg.ID = 1
-
-                DaysString = "10"
-
-                Dim intdays As Integer = Int32.Parse(DaysString)
 
                 Notif_Eng = New OpenNETCF.Notification.NotificationEngine(ohDll.C_Guid.NewGuid())
 
@@ -297,7 +291,7 @@ Partial Public Class MainMenu
 
     Public Sub InsertText(ByVal textToAdd As String, ByVal WhichWindow As String)
 
-        If WhichWindow = "Message".ToString Then
+        If WhichWindow = "Message" Then
 
             'If there are some selected text we delete it
             If Message.SelectionLength > 0 Then
@@ -346,7 +340,7 @@ Partial Public Class MainMenu
 
             End If
 
-        ElseIf WhichWindow = "TelNumber".ToString Then
+        ElseIf WhichWindow = "TelNumber" Then
 
             'If there are some selected text we delete it
             If TelNumber.SelectionLength > 0 Then
@@ -553,7 +547,7 @@ Partial Public Class MainMenu
             ' Removing item 1 until none remain empties the picked list, so the next visit starts
             ' fresh.
             While CountMob() <> 0
-                RemoveMob(GetMob(1).ToString) ' remove all added numbers, for next time
+                RemoveMob(GetMob(1)) ' remove all added numbers, for next time
             End While
             TelNumber.Text &= PhoneNumToAdd
             TelNumber.SelectionStart = Len(TelNumber.Text)

@@ -232,30 +232,30 @@ Partial Public Class MainMenu
             ' Every character in it is a letter, so each one adds exactly one digit.
             For i = NewWord.Length - 1 To 0 Step -1
                 If NewWord.ToLower.Chars(i) = "a" Or NewWord.ToLower.Chars(i) = "b" Or NewWord.ToLower.Chars(i) = "c" Then
-                    NewStringtot9 += "2".ToString()
+                    NewStringtot9 += "2"
                 End If
                 If NewWord.ToLower.Chars(i) = "d" Or NewWord.ToLower.Chars(i) = "e" Or NewWord.ToLower.Chars(i) = "f" Then
-                    NewStringtot9 += "3".ToString()
+                    NewStringtot9 += "3"
                 End If
                 If NewWord.ToLower.Chars(i) = "g" Or NewWord.ToLower.Chars(i) = "h" Or NewWord.ToLower.Chars(i) = "i" Then
-                    NewStringtot9 += "4".ToString()
+                    NewStringtot9 += "4"
                 End If
                 If NewWord.ToLower.Chars(i) = "j" Or NewWord.ToLower.Chars(i) = "k" Or NewWord.ToLower.Chars(i) = "l" Then
-                    NewStringtot9 += "5".ToString()
+                    NewStringtot9 += "5"
                 End If
                 If NewWord.ToLower.Chars(i) = "m" Or NewWord.ToLower.Chars(i) = "n" Or NewWord.ToLower.Chars(i) = "o" Then
-                    NewStringtot9 += "6".ToString()
+                    NewStringtot9 += "6"
                 End If
                 If NewWord.ToLower.Chars(i) = "p" Or NewWord.ToLower.Chars(i) = "q" Or NewWord.ToLower.Chars(i) = "r" Or _
                 NewWord.ToLower.Chars(i) = "s" Then
-                    NewStringtot9 += "7".ToString()
+                    NewStringtot9 += "7"
                 End If
                 If NewWord.ToLower.Chars(i) = "t" Or NewWord.ToLower.Chars(i) = "u" Or NewWord.ToLower.Chars(i) = "v" Then
-                    NewStringtot9 += "8".ToString()
+                    NewStringtot9 += "8"
                 End If
                 If NewWord.ToLower.Chars(i) = "w" Or NewWord.ToLower.Chars(i) = "x" Or NewWord.ToLower.Chars(i) = "y" Or _
                 NewWord.ToLower.Chars(i) = "z" Then
-                    NewStringtot9 += "9".ToString()
+                    NewStringtot9 += "9"
                 End If
             Next
             ' Set before initt9 and InsertT9 so that InsertT9 neither resets the sequence nor

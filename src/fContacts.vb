@@ -232,8 +232,8 @@ Public Class fContacts
             ' This gives " 'name' <mobile>" with a leading space, e.g. " 'Ann Lee' <+4412>".
             ' SelectedValue is MobileTelephoneNumber because of ValueMember. butRmvCnt_Click
             ' builds the same text the same way, so change both together.
-            Num = (" '" + ContactName + "'" + " <" + ListBox1.SelectedValue.ToString + ">").ToString
-            Sts = (AddMob(Num))
+            Num = " '" + ContactName + "'" + " <" + ListBox1.SelectedValue.ToString + ">"
+            Sts = AddMob(Num)
             ' The confirmation appears only when AddMob returns True. A False result passes
             ' silently.
             If Sts = True Then
@@ -277,8 +277,8 @@ Public Class fContacts
             ContactName = Replace(ContactName, "+", "")
             ' This must match the text built in butAddCnt_Click for the same contact, or RemoveMob
             ' is handed a different string than AddMob got.
-            Num = (" '" + ContactName + "'" + " <" + ListBox1.SelectedValue.ToString + ">").ToString
-            Sts = (RemoveMob(Num))
+            Num = " '" + ContactName + "'" + " <" + ListBox1.SelectedValue.ToString + ">"
+            Sts = RemoveMob(Num)
             If Sts = True Then
                 MsgBox(ListBox1.SelectedItem.ToString + " has been removed from the send list.")
             End If
