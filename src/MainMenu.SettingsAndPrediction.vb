@@ -176,7 +176,6 @@ Partial Public Class MainMenu
     ''' or a one-letter word, falls back to a plain one-character delete.
     ''' </summary>
     Private Function DeleteinT9()
-        Dim changedflag As Boolean = False
         Dim SelectionLengthTmp As Integer = Message.SelectionLength
         Dim FullString As String = Message.Text
         Dim SelectStart As Integer = Message.SelectionStart
@@ -186,7 +185,6 @@ Partial Public Class MainMenu
         Dim NewWord As String = ""
         Dim NewStringtot9 As String
         Dim BeginningSpaceStop As Boolean = False
-        Dim LeadingStarter As Boolean = False
         Do While i > -1 And Not BeginningSpaceStop
             ' Only a to z, in either case, count as part of the word. Any other character ends the
             ' backward scan.
