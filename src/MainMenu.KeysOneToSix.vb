@@ -32,7 +32,6 @@ Partial Public Class MainMenu
         ' Get the contact selected from Contacts List.
         Dim myOutlook = New InTheHand.PocketOutlook.OutlookApplication
         Dim myItem = myOutlook.GetItemFromOid(e.Oid, e.Type)
-        Dim SelectionStart = TelNumber.SelectionStart ' Set variable for selection start position
         Dim ThisContact = CType(myItem, Contact)
 
         ' Now lets display contact details in the Textbox

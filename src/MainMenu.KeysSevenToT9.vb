@@ -531,17 +531,17 @@ Partial Public Class MainMenu
                 ButT9.BringToFront()
             End If
             Shift = False
-            Dim i As String = Message.Text
+            Dim msgText As String = Message.Text
             Dim j As Integer = Message.SelectionStart
-            Dim MyString As String
+            Dim beforeCaret As String
             ' At position 0 the caret stays put, but T9 has already been switched off and Shift
             ' cleared above.
             If j > 0 Then
-                MyString = Strings.Left(i, j)
+                beforeCaret = Strings.Left(msgText, j)
                 ' This is the text before the caret. If it ends in a CR LF pair, the caret moves
                 ' back two places so it never lands between CR and LF. Example: "ab"+CrLf+"c" with
                 ' the caret at 4 gives "ab"+CrLf, so the caret moves to 2.
-                If MyString.EndsWith(vbCrLf) Then
+                If beforeCaret.EndsWith(vbCrLf) Then
                     MoveInputCursor(-2, "Message")
                 Else
                     MoveInputCursor(-1, "Message")
@@ -594,13 +594,13 @@ Partial Public Class MainMenu
                     ButT9.BringToFront()
                 End If
                 Shift = False
-                Dim i As String = Message.Text
-                Dim MyString As String
-                ' This is the text from the caret to the end, i.Length - j characters long.
+                Dim msgText As String = Message.Text
+                Dim afterCaret As String
+                ' This is the text from the caret to the end, msgText.Length - j characters long.
                 ' Example: "ab"+CrLf+"c" (length 5) with the caret at 2 gives CrLf+"c", so the
                 ' caret moves by 2 to 4 and skips the whole line break.
-                MyString = Strings.Right(i, i.Length - j)
-                If MyString.StartsWith(vbCrLf) Then
+                afterCaret = Strings.Right(msgText, msgText.Length - j)
+                If afterCaret.StartsWith(vbCrLf) Then
                     MoveInputCursor(2, "Message")
                 Else
                     MoveInputCursor(1, "Message")
